@@ -1,0 +1,4 @@
+Partial Class Apply_LikeMindedPeople
+    Inherits System.Web.UI.Page
+
+End Class

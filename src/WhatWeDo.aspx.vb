@@ -1,0 +1,4 @@
+Partial Class Apply_WhatWeDo
+    Inherits System.Web.UI.Page
+
+End Class
