@@ -12,7 +12,7 @@ Imports System.Web.UI.HtmlControls
 Partial Class Apply_GroupApplication
     Inherits System.Web.UI.Page
     ''' <summary>
-    ''' A shared helper. On this page it is used only to pass txtAddress2.
+    ''' A shared helper. On this page it passes txtAddress2 and txtGroupContribution.
     ''' </summary>
     Dim objShared As New BLL_Shared
     Protected Sub btnSubmit_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles btnSubmit.Click
@@ -69,7 +69,7 @@ Partial Class Apply_GroupApplication
                  txtHeardAboutUs.Text, _
                  Nothing, _
                  Nothing, _
-                 txtGroupContribution.Text)
+                 objShared.GetDecValue(txtGroupContribution.Text))
         ' The attachments below are linked by the value this lookup returns. The reference shown
         ' to the applicant is the InsertRow result instead, so a change to either value has to be
         ' matched against the database.
