@@ -436,6 +436,9 @@ Partial Class Apply_GroupApplication
             ' Any failure reaches btnSubmit_Click, so the redirect is skipped while the stored
             ' application and files remain.
             Throw ex
+        Finally
+            If msg IsNot Nothing Then msg.Dispose()
+            If SmtpMail IsNot Nothing Then SmtpMail.Dispose()
         End Try
     End Sub
 End Class

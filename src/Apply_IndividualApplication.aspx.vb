@@ -182,9 +182,9 @@ Partial Class Apply_IndividualApplication
     ''' </summary>
     Protected Sub ConfirmationEmail()
 
+        Dim SmtpMail As New SmtpClient
+        Dim EMail As New MailMessage
         Try
-            Dim SmtpMail As New SmtpClient
-            Dim EMail As New MailMessage
             Dim SenderAddress As New MailAddress(System.Configuration.ConfigurationManager.AppSettings("EmailFrom"), System.Configuration.ConfigurationManager.AppSettings("EmailFromName")) ' define the sender 
             Dim strBody As String
 
@@ -316,6 +316,9 @@ Partial Class Apply_IndividualApplication
             SmtpMail.Send(EMail)
         Catch ex As Exception
             Throw ex
+        Finally
+            EMail.Dispose()
+            SmtpMail.Dispose()
         End Try
 
     End Sub
