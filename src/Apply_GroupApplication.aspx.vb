@@ -18,7 +18,7 @@ Partial Class Apply_GroupApplication
     Protected Sub btnSubmit_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles btnSubmit.Click
 
         ' Used only to look up the number that the attachments are filed under.
-        Dim ZenmetoAccessCodeInserted As New CoreDetailsTableAdapters.FND_ApplicationIDTableAdapter
+        Dim taFND As New CoreDetailsTableAdapters.FND_ApplicationIDTableAdapter
         ' InsertRow must run first, because its return value is the only source of ApplicationID,
         ' and the lookup, every attachment and the e-mail depend on it. The arguments are
         ' positional, so adding or reordering a column means matching this list exactly. The
@@ -27,11 +27,11 @@ Partial Class Apply_GroupApplication
         ' merged into one field, each preceded by its question and separated by a blank line.
         ' txtGroupContribution is written both there and in the last argument. DateAndTime.Today
         ' gives the date with no time part.
-        Dim ts As New CoreDetailsTableAdapters.QueriesTableAdapter
+        Dim ta As New CoreDetailsTableAdapters.QueriesTableAdapter
         '''''''''''''''''''''''''''''''''''''''''''''''''''''''
         'This portion passes data to the database'''''''''''''
         '''''''''''''''''''''''''''''''''''''''''''''''''''''''
-        Dim ApplicationID As Integer = ts.InsertRow( _
+        Dim ApplicationID As Integer = ta.InsertRow( _
                  Nothing, _
                  DateAndTime.Today(), _
                  1, _
@@ -73,7 +73,7 @@ Partial Class Apply_GroupApplication
         ' The attachments below are linked by the value this lookup returns. The reference shown
         ' to the applicant is the InsertRow result instead, so a change to either value has to be
         ' matched against the database.
-        Dim ApplicationNumber As Integer = ZenmetoAccessCodeInserted.GetByApplicationNumber(ApplicationID)
+        Dim FNDAppID As Integer = taFND.GetByApplicationNumber(ApplicationID)
         ' This must be set before ConfirmationEmail runs, because the e-mail reads the reference
         ' from this control rather than taking a parameter. The Integer is converted to text
         ' implicitly.
@@ -92,12 +92,12 @@ Partial Class Apply_GroupApplication
             ' Substring(8, 20 - 7 - 1 = 12) gives "accounts.pdf". A name with no backslash gives
             ' LastIndexOf = -1, so Substring(0, Length) keeps the whole name.
             sFilename = sFilename.Substring(sFilename.LastIndexOf("\") + 1, sFilename.Length - sFilename.LastIndexOf("\") - 1)
-            Dim ts6 As New CoreDetailsTableAdapters.QueriesTableAdapter
+            Dim taAttach As New CoreDetailsTableAdapters.QueriesTableAdapter
             ' Each upload is a separate insert, with no transaction around this method. A failure
             ' here leaves the application row and any earlier attachments stored, and no e-mail is
             ' sent. The category string groups the files, and all three financial uploads share
             ' "Statutory Funding".
-            ts6.InsertAttachment(ApplicationNumber,
+            taAttach.InsertAttachment(FNDAppID,
                       "Statutory Funding",
                       sFile.ContentType,
                       sFilename,
@@ -115,8 +115,8 @@ Partial Class Apply_GroupApplication
             Dim sFilename As String = sFile.FileName
 
             sFilename = sFilename.Substring(sFilename.LastIndexOf("\") + 1, sFilename.Length - sFilename.LastIndexOf("\") - 1)
-            Dim ts6 As New CoreDetailsTableAdapters.QueriesTableAdapter
-            ts6.InsertAttachment(ApplicationNumber,
+            Dim taAttach As New CoreDetailsTableAdapters.QueriesTableAdapter
+            taAttach.InsertAttachment(FNDAppID,
                       "Statutory Funding",
                       sFile.ContentType,
                       sFilename,
@@ -132,8 +132,8 @@ Partial Class Apply_GroupApplication
             Dim sFilename As String = sFile.FileName
 
             sFilename = sFilename.Substring(sFilename.LastIndexOf("\") + 1, sFilename.Length - sFilename.LastIndexOf("\") - 1)
-            Dim ts6 As New CoreDetailsTableAdapters.QueriesTableAdapter
-            ts6.InsertAttachment(ApplicationNumber,
+            Dim taAttach As New CoreDetailsTableAdapters.QueriesTableAdapter
+            taAttach.InsertAttachment(FNDAppID,
                       "Statutory Funding",
                       sFile.ContentType,
                       sFilename,
@@ -152,8 +152,8 @@ Partial Class Apply_GroupApplication
             Dim sFilename As String = sFile.FileName
 
             sFilename = sFilename.Substring(sFilename.LastIndexOf("\") + 1, sFilename.Length - sFilename.LastIndexOf("\") - 1)
-            Dim ts6 As New CoreDetailsTableAdapters.QueriesTableAdapter
-            ts6.InsertAttachment(ApplicationNumber,
+            Dim taAttach As New CoreDetailsTableAdapters.QueriesTableAdapter
+            taAttach.InsertAttachment(FNDAppID,
                       "Cost Breakdown",
                       sFile.ContentType,
                       sFilename,
@@ -169,8 +169,8 @@ Partial Class Apply_GroupApplication
             Dim sFilename As String = sFile.FileName
 
             sFilename = sFilename.Substring(sFilename.LastIndexOf("\") + 1, sFilename.Length - sFilename.LastIndexOf("\") - 1)
-            Dim ts6 As New CoreDetailsTableAdapters.QueriesTableAdapter
-            ts6.InsertAttachment(ApplicationNumber,
+            Dim taAttach As New CoreDetailsTableAdapters.QueriesTableAdapter
+            taAttach.InsertAttachment(FNDAppID,
                       "Cost Breakdown",
                       sFile.ContentType,
                       sFilename,
@@ -186,8 +186,8 @@ Partial Class Apply_GroupApplication
             Dim sFilename As String = sFile.FileName
 
             sFilename = sFilename.Substring(sFilename.LastIndexOf("\") + 1, sFilename.Length - sFilename.LastIndexOf("\") - 1)
-            Dim ts6 As New CoreDetailsTableAdapters.QueriesTableAdapter
-            ts6.InsertAttachment(ApplicationNumber,
+            Dim taAttach As New CoreDetailsTableAdapters.QueriesTableAdapter
+            taAttach.InsertAttachment(FNDAppID,
                       "Cost Breakdown",
                       sFile.ContentType,
                       sFilename,
@@ -206,8 +206,8 @@ Partial Class Apply_GroupApplication
             Dim sFilename As String = sFile.FileName
 
             sFilename = sFilename.Substring(sFilename.LastIndexOf("\") + 1, sFilename.Length - sFilename.LastIndexOf("\") - 1)
-            Dim ts6 As New CoreDetailsTableAdapters.QueriesTableAdapter
-            ts6.InsertAttachment(ApplicationNumber,
+            Dim taAttach As New CoreDetailsTableAdapters.QueriesTableAdapter
+            taAttach.InsertAttachment(FNDAppID,
                       "Additional Information",
                       sFile.ContentType,
                       sFilename,
@@ -223,8 +223,8 @@ Partial Class Apply_GroupApplication
             Dim sFilename As String = sFile.FileName
 
             sFilename = sFilename.Substring(sFilename.LastIndexOf("\") + 1, sFilename.Length - sFilename.LastIndexOf("\") - 1)
-            Dim ts6 As New CoreDetailsTableAdapters.QueriesTableAdapter
-            ts6.InsertAttachment(ApplicationNumber,
+            Dim taAttach As New CoreDetailsTableAdapters.QueriesTableAdapter
+            taAttach.InsertAttachment(FNDAppID,
                       "Additional Information",
                       sFile.ContentType,
                       sFilename,
@@ -240,8 +240,8 @@ Partial Class Apply_GroupApplication
             Dim sFilename As String = sFile.FileName
 
             sFilename = sFilename.Substring(sFilename.LastIndexOf("\") + 1, sFilename.Length - sFilename.LastIndexOf("\") - 1)
-            Dim ts6 As New CoreDetailsTableAdapters.QueriesTableAdapter
-            ts6.InsertAttachment(ApplicationNumber,
+            Dim taAttach As New CoreDetailsTableAdapters.QueriesTableAdapter
+            taAttach.InsertAttachment(FNDAppID,
                       "Additional Information",
                       sFile.ContentType,
                       sFilename,
@@ -261,8 +261,8 @@ Partial Class Apply_GroupApplication
             Dim sFilename As String = sFile.FileName
 
             sFilename = sFilename.Substring(sFilename.LastIndexOf("\") + 1, sFilename.Length - sFilename.LastIndexOf("\") - 1)
-            Dim ts6 As New CoreDetailsTableAdapters.QueriesTableAdapter
-            ts6.InsertAttachment(ApplicationNumber,
+            Dim taAttach As New CoreDetailsTableAdapters.QueriesTableAdapter
+            taAttach.InsertAttachment(FNDAppID,
                       "Annual Accounts",
                       sFile.ContentType,
                       sFilename,
@@ -278,8 +278,8 @@ Partial Class Apply_GroupApplication
             Dim sFilename As String = sFile.FileName
 
             sFilename = sFilename.Substring(sFilename.LastIndexOf("\") + 1, sFilename.Length - sFilename.LastIndexOf("\") - 1)
-            Dim ts6 As New CoreDetailsTableAdapters.QueriesTableAdapter
-            ts6.InsertAttachment(ApplicationNumber,
+            Dim taAttach As New CoreDetailsTableAdapters.QueriesTableAdapter
+            taAttach.InsertAttachment(FNDAppID,
                       "Annual Accounts",
                       sFile.ContentType,
                       sFilename,
@@ -295,8 +295,8 @@ Partial Class Apply_GroupApplication
             Dim sFilename As String = sFile.FileName
 
             sFilename = sFilename.Substring(sFilename.LastIndexOf("\") + 1, sFilename.Length - sFilename.LastIndexOf("\") - 1)
-            Dim ts6 As New CoreDetailsTableAdapters.QueriesTableAdapter
-            ts6.InsertAttachment(ApplicationNumber,
+            Dim taAttach As New CoreDetailsTableAdapters.QueriesTableAdapter
+            taAttach.InsertAttachment(FNDAppID,
                       "Annual Accounts",
                       sFile.ContentType,
                       sFilename,
