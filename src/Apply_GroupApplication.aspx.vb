@@ -82,7 +82,7 @@ Partial Class Apply_GroupApplication
         If FUFinancial1.HasFile Then
 
             Dim sFile As System.Web.HttpPostedFile = FUFinancial1.PostedFile
-            Dim imageBytes(sFile.ContentLength) As Byte
+            Dim imageBytes As Byte()
 
             imageBytes = FUFinancial1.FileBytes
             Dim sFilename As String = sFile.FileName
@@ -109,7 +109,7 @@ Partial Class Apply_GroupApplication
         If FUFinancial2.HasFile Then
 
             Dim sFile As System.Web.HttpPostedFile = FUFinancial2.PostedFile
-            Dim imageBytes(sFile.ContentLength) As Byte
+            Dim imageBytes As Byte()
 
             imageBytes = FUFinancial2.FileBytes
             Dim sFilename As String = sFile.FileName
@@ -126,7 +126,7 @@ Partial Class Apply_GroupApplication
         If FUFinancial3.HasFile Then
 
             Dim sFile As System.Web.HttpPostedFile = FUFinancial3.PostedFile
-            Dim imageBytes(sFile.ContentLength) As Byte
+            Dim imageBytes As Byte()
 
             imageBytes = FUFinancial3.FileBytes
             Dim sFilename As String = sFile.FileName
@@ -146,7 +146,7 @@ Partial Class Apply_GroupApplication
 
             ' Files from the FUCost controls are stored under "Cost Breakdown".
             Dim sFile As System.Web.HttpPostedFile = FUCost1.PostedFile
-            Dim imageBytes(sFile.ContentLength) As Byte
+            Dim imageBytes As Byte()
 
             imageBytes = FUCost1.FileBytes
             Dim sFilename As String = sFile.FileName
@@ -163,7 +163,7 @@ Partial Class Apply_GroupApplication
         If FUCost2.HasFile Then
 
             Dim sFile As System.Web.HttpPostedFile = FUCost2.PostedFile
-            Dim imageBytes(sFile.ContentLength) As Byte
+            Dim imageBytes As Byte()
 
             imageBytes = FUCost2.FileBytes
             Dim sFilename As String = sFile.FileName
@@ -180,7 +180,7 @@ Partial Class Apply_GroupApplication
         If FUCost3.HasFile Then
 
             Dim sFile As System.Web.HttpPostedFile = FUCost3.PostedFile
-            Dim imageBytes(sFile.ContentLength) As Byte
+            Dim imageBytes As Byte()
 
             imageBytes = FUCost3.FileBytes
             Dim sFilename As String = sFile.FileName
@@ -200,7 +200,7 @@ Partial Class Apply_GroupApplication
 
             ' Files from the FUTrustee controls are stored under "Additional Information".
             Dim sFile As System.Web.HttpPostedFile = FUTrustee1.PostedFile
-            Dim imageBytes(sFile.ContentLength) As Byte
+            Dim imageBytes As Byte()
 
             imageBytes = FUTrustee1.FileBytes
             Dim sFilename As String = sFile.FileName
@@ -217,7 +217,7 @@ Partial Class Apply_GroupApplication
         If FUTrustee2.HasFile Then
 
             Dim sFile As System.Web.HttpPostedFile = FUTrustee2.PostedFile
-            Dim imageBytes(sFile.ContentLength) As Byte
+            Dim imageBytes As Byte()
 
             imageBytes = FUTrustee2.FileBytes
             Dim sFilename As String = sFile.FileName
@@ -234,7 +234,7 @@ Partial Class Apply_GroupApplication
         If FUTrustee3.HasFile Then
 
             Dim sFile As System.Web.HttpPostedFile = FUTrustee3.PostedFile
-            Dim imageBytes(sFile.ContentLength) As Byte
+            Dim imageBytes As Byte()
 
             imageBytes = FUTrustee3.FileBytes
             Dim sFilename As String = sFile.FileName
@@ -255,7 +255,7 @@ Partial Class Apply_GroupApplication
             ' Files from the FUIncome controls are stored under "Annual Accounts". They are
             ' handled after the other three sections, so their attachment rows are inserted last.
             Dim sFile As System.Web.HttpPostedFile = FUIncome1.PostedFile
-            Dim imageBytes(sFile.ContentLength) As Byte
+            Dim imageBytes As Byte()
 
             imageBytes = FUIncome1.FileBytes
             Dim sFilename As String = sFile.FileName
@@ -272,7 +272,7 @@ Partial Class Apply_GroupApplication
         If FUIncome2.HasFile Then
 
             Dim sFile As System.Web.HttpPostedFile = FUIncome2.PostedFile
-            Dim imageBytes(sFile.ContentLength) As Byte
+            Dim imageBytes As Byte()
 
             imageBytes = FUIncome2.FileBytes
             Dim sFilename As String = sFile.FileName
@@ -289,7 +289,7 @@ Partial Class Apply_GroupApplication
         If FUIncome3.HasFile Then
 
             Dim sFile As System.Web.HttpPostedFile = FUIncome3.PostedFile
-            Dim imageBytes(sFile.ContentLength) As Byte
+            Dim imageBytes As Byte()
 
             imageBytes = FUIncome3.FileBytes
             Dim sFilename As String = sFile.FileName

@@ -45,7 +45,6 @@ Partial Class Apply_IndividualApplication
         If FUFinancial1.HasFile = True Then
             Dim objPostedFile As HttpPostedFile = FUFinancial1.PostedFile
 
-            btBinaryContent = New Byte(objPostedFile.ContentLength) {}
             btBinaryContent = FUFinancial1.FileBytes
             strFilePath = objPostedFile.FileName
             ' Older browsers post the full client path, so only the text after the last backslash
@@ -64,7 +63,6 @@ Partial Class Apply_IndividualApplication
         If FUFinancial2.HasFile = True Then
             Dim objPostedFile As HttpPostedFile = FUFinancial2.PostedFile
 
-            btBinaryContent = New Byte(objPostedFile.ContentLength) {}
             btBinaryContent = FUFinancial2.FileBytes
             strFilePath = objPostedFile.FileName
             strFileName = strFilePath.Substring(strFilePath.LastIndexOf("\") + 1, strFilePath.Length - strFilePath.LastIndexOf("\") - 1)
@@ -77,7 +75,6 @@ Partial Class Apply_IndividualApplication
         If FUFinancial3.HasFile = True Then
             Dim objPostedFile As HttpPostedFile = FUFinancial3.PostedFile
 
-            btBinaryContent = New Byte(objPostedFile.ContentLength) {}
             btBinaryContent = FUFinancial3.FileBytes
             strFilePath = objPostedFile.FileName
             strFileName = strFilePath.Substring(strFilePath.LastIndexOf("\") + 1, strFilePath.Length - strFilePath.LastIndexOf("\") - 1)
@@ -91,7 +88,6 @@ Partial Class Apply_IndividualApplication
         If FUCost1.HasFile = True Then
             Dim objPostedFile As HttpPostedFile = FUCost1.PostedFile
 
-            btBinaryContent = New Byte(objPostedFile.ContentLength) {}
             btBinaryContent = FUCost1.FileBytes
             strFilePath = objPostedFile.FileName
             strFileName = strFilePath.Substring(strFilePath.LastIndexOf("\") + 1, strFilePath.Length - strFilePath.LastIndexOf("\") - 1)
@@ -103,7 +99,6 @@ Partial Class Apply_IndividualApplication
         If FUCost2.HasFile = True Then
             Dim objPostedFile As HttpPostedFile = FUCost2.PostedFile
 
-            btBinaryContent = New Byte(objPostedFile.ContentLength) {}
             btBinaryContent = FUCost2.FileBytes
             strFilePath = objPostedFile.FileName
             strFileName = strFilePath.Substring(strFilePath.LastIndexOf("\") + 1, strFilePath.Length - strFilePath.LastIndexOf("\") - 1)
@@ -116,7 +111,6 @@ Partial Class Apply_IndividualApplication
         If FUCost3.HasFile = True Then
             Dim objPostedFile As HttpPostedFile = FUCost3.PostedFile
 
-            btBinaryContent = New Byte(objPostedFile.ContentLength) {}
             btBinaryContent = FUCost3.FileBytes
             strFilePath = objPostedFile.FileName
             strFileName = strFilePath.Substring(strFilePath.LastIndexOf("\") + 1, strFilePath.Length - strFilePath.LastIndexOf("\") - 1)
@@ -130,7 +124,6 @@ Partial Class Apply_IndividualApplication
         If FUTrustee1.HasFile = True Then
             Dim objPostedFile As HttpPostedFile = FUTrustee1.PostedFile
 
-            btBinaryContent = New Byte(objPostedFile.ContentLength) {}
             btBinaryContent = FUTrustee1.FileBytes
             strFilePath = objPostedFile.FileName
             strFileName = strFilePath.Substring(strFilePath.LastIndexOf("\") + 1, strFilePath.Length - strFilePath.LastIndexOf("\") - 1)
@@ -142,7 +135,6 @@ Partial Class Apply_IndividualApplication
         If FUTrustee2.HasFile = True Then
             Dim objPostedFile As HttpPostedFile = FUTrustee2.PostedFile
 
-            btBinaryContent = New Byte(objPostedFile.ContentLength) {}
             btBinaryContent = FUTrustee2.FileBytes
             strFilePath = objPostedFile.FileName
             strFileName = strFilePath.Substring(strFilePath.LastIndexOf("\") + 1, strFilePath.Length - strFilePath.LastIndexOf("\") - 1)
@@ -155,7 +147,6 @@ Partial Class Apply_IndividualApplication
         If FUTrustee3.HasFile = True Then
             Dim objPostedFile As HttpPostedFile = FUTrustee3.PostedFile
 
-            btBinaryContent = New Byte(objPostedFile.ContentLength) {}
             btBinaryContent = FUTrustee3.FileBytes
             strFilePath = objPostedFile.FileName
             strFileName = strFilePath.Substring(strFilePath.LastIndexOf("\") + 1, strFilePath.Length - strFilePath.LastIndexOf("\") - 1)
